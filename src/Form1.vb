@@ -134,7 +134,7 @@ Public Class Form1
             Dim Directory As String
 
             Directory = System.IO.Path.GetDirectoryName(SavedPath)
-            PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+            PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
             PictureBox1.Load(PathString)
             FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
 
@@ -202,14 +202,14 @@ Public Class Form1
 
             Filenumber = Filenumber + 1
 
-            PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+            PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
 
             ' Playback stops one short of MaxFileNumber. The stop frame is still shown, but
             ' Filenumber and TrackBar1 go back to MinFilenumber, so the next Play starts over.
             If (Filenumber >= MaxFileNumber - 1) Then
                 Timer1.Enabled = False
                 TrackBar1.Value = Filenumber
-                PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+                PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
                 Play.Text = "Play"
                 ClickCount = 2
                 Filenumber = MinFilenumber
@@ -241,7 +241,7 @@ Public Class Form1
                 ' The text converts implicitly; non-numeric input throws, and the Catch skips
                 ' clearing TextBox1.
                 Filenumber = TextBox1.Text
-                PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+                PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
 
                 ' After the message, Load throws for the missing file and the Catch skips the
                 ' rest, leaving Filenumber at the entered value.
@@ -272,7 +272,7 @@ Public Class Form1
 
             Timer1.Enabled = False
             Filenumber = Filenumber + 1
-            PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+            PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
             ' Filenumber is left at MaxFileNumber and no frame is loaded.
             If (Filenumber >= MaxFileNumber - 1) Then
                 Filenumber = MaxFileNumber
@@ -317,7 +317,7 @@ Public Class Form1
 
             Timer1.Enabled = False
             Filenumber = Filenumber - 1
-            PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+            PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
 
             ' A missing file marks the lower end, and Filenumber is restored.
             If Not File.Exists(PathString) Then
@@ -363,7 +363,7 @@ Public Class Form1
                 Filenumber = Filenumber - 1
             End If
 
-            PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+            PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
             ' The step is undone at either end, and Timer2 keeps running until release.
             If Not File.Exists(PathString) Then
                 If FrameDirection = True Then
@@ -409,7 +409,7 @@ Public Class Form1
         Try
             Filenumber = TrackBar1.Value
             Directory = System.IO.Path.GetDirectoryName(PathString)
-            PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+            PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
 
 
             PictureBox1.Load(PathString)
@@ -530,29 +530,29 @@ Public Class Form1
             Dim Directory As String
 
             Directory = System.IO.Path.GetDirectoryName(PathString)
-            System.IO.Directory.CreateDirectory(Directory & "\SubFolder")
+            System.IO.Directory.CreateDirectory(Directory & Path.DirectorySeparatorChar & "SubFolder")
 
             'Below, we will copy Mencoder to the desired directory
-            FileCopy(Application.StartupPath & "\mencoder.exe", Directory & "\SubFolder\mencoder.exe")
+            FileCopy(Application.StartupPath & Path.DirectorySeparatorChar & "mencoder.exe", Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "mencoder.exe")
 
             'Below, we will copy the Image files to the desired directory
             For FileCount = StartFileNumber To EndFileNumber
-                FileCopy(Directory & "\" & FilenameOnly & FileCount & ImageFormatType, Directory & "\SubFolder\" & FilenameOnly & FileCount & ImageFormatType)
+                FileCopy(Directory & Path.DirectorySeparatorChar & FilenameOnly & FileCount & ImageFormatType, Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & FilenameOnly & FileCount & ImageFormatType)
             Next
 
             'The following builds the list.txt file for mencoder.
             For FileCount = StartFileNumber To EndFileNumber
                 ' list.txt names the images in the original folder, not the copies made above.
-                builder.AppendLine(Directory & "\" & FilenameOnly & FileCount & ImageFormatType)
+                builder.AppendLine(Directory & Path.DirectorySeparatorChar & FilenameOnly & FileCount & ImageFormatType)
             Next
-            File.WriteAllText(Directory & "\SubFolder\list.txt", builder.ToString)
+            File.WriteAllText(Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "list.txt", builder.ToString)
 
 
             'This line above creates the list.txt file in the desired directory
 
 
             'The following command is used when writing the batch file
-            System.Environment.CurrentDirectory = (Directory & "\SubFolder")
+            System.Environment.CurrentDirectory = (Directory & Path.DirectorySeparatorChar & "SubFolder")
 
 
             'Below is the code setup to write the Batch File
@@ -601,11 +601,11 @@ Public Class Form1
             ' without asking.
             batchfile.AppendLine("xcopy video1." & FormatType & " .. /Y") 'This copies the created video into the original folder
             batchfile.AppendLine("del video1." & FormatType) 'This deletes the file copy of the video in the subfolder
-            File.WriteAllText(Directory & "\SubFolder\mencoder2.bat", batchfile.ToString)
+            File.WriteAllText(Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "mencoder2.bat", batchfile.ToString)
 
             ' The batch file names mencoder, list.txt and video1 without a path, so they resolve
             ' in SubFolder, the current directory set above.
-            Dim startinfo As ProcessStartInfo = New ProcessStartInfo(Directory & "\SubFolder\mencoder2.bat")
+            Dim startinfo As ProcessStartInfo = New ProcessStartInfo("cmd.exe", "/c """ & Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "mencoder2.bat""")
             startinfo.WindowStyle = ProcessWindowStyle.Hidden
             Process.Start(startinfo).WaitForExit()
 
@@ -627,18 +627,18 @@ Public Class Form1
 
             'The following cleans up and deletes all the files in the subfolder. 
             For FileCount = StartFileNumber To EndFileNumber
-                File.Delete(Directory & "\SubFolder\" & FilenameOnly & FileCount & ImageFormatType)
+                File.Delete(Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & FilenameOnly & FileCount & ImageFormatType)
             Next
 
-            File.Delete(Directory & "\SubFolder\mencoder.exe")
-            File.Delete(Directory & "\SubFolder\mencoder2.bat")
-            File.Delete(Directory & "\SubFolder\list.txt")
+            File.Delete(Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "mencoder.exe")
+            File.Delete(Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "mencoder2.bat")
+            File.Delete(Directory & Path.DirectorySeparatorChar & "SubFolder" & Path.DirectorySeparatorChar & "list.txt")
 
             ' Windows cannot remove a process's current directory, so it moves back first.
             ' Directory.Delete without recursion also needs the files above gone. If it throws,
             ' the Catch leaves the label at "Processing...".
             System.Environment.CurrentDirectory = (Directory)
-            System.IO.Directory.Delete(Directory & "\SubFolder")
+            System.IO.Directory.Delete(Directory & Path.DirectorySeparatorChar & "SubFolder")
 
             Label6.Font = New Font(FontFamily.GenericSansSerif, 8, FontStyle.Regular)
             Label6.ForeColor = Color.Black
@@ -656,20 +656,20 @@ Public Class Form1
             Directory = System.IO.Path.GetDirectoryName(PathString)
             ' The frame after Filenumber is the one examined. When it is missing, the scan is at
             ' the end, and startButtontoggle = 2 makes Detect leave its loop.
-            If System.IO.File.Exists(Directory & "\" & FilenameOnly & Filenumber + 1 & ImageFormatType) Then
-                current_bmap = New Bitmap(Directory & "\" & FilenameOnly & Filenumber + 1 & ImageFormatType)
+            If System.IO.File.Exists(Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber + 1 & ImageFormatType) Then
+                current_bmap = New Bitmap(Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber + 1 & ImageFormatType)
             Else
                 Filenumber = MaxFileNumber
                 startButtontoggle = 2
                 Exit Sub
             End If
 
-            If System.IO.File.Exists(Directory & "\" & FilenameOnly & Filenumber & ImageFormatType) Then
-                prev_bmap = New Bitmap(Directory & "\" & FilenameOnly & Filenumber & ImageFormatType)
+            If System.IO.File.Exists(Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType) Then
+                prev_bmap = New Bitmap(Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType)
             Else
                 ' With no earlier frame, the next frame is compared with itself, which can never
                 ' pass the test because sensitivity is at least 60.
-                prev_bmap = New Bitmap(Directory & "\" & FilenameOnly & Filenumber + 1 & ImageFormatType)
+                prev_bmap = New Bitmap(Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber + 1 & ImageFormatType)
             End If
 
             Dim bmap2 As New Bitmap(CType(current_bmap, Image))
@@ -804,8 +804,8 @@ Public Class Form1
             AnomalyFileNumber = AnomalyFileNumber + 1
             ' DateString gives today's date as MM-dd-yyyy, so each calendar day gets its own
             ' folder and a scan running past midnight splits across two.
-            If Not System.IO.Directory.Exists(Directory & "\" & DateString) Then
-                System.IO.Directory.CreateDirectory(Directory & "\" & DateString)
+            If Not System.IO.Directory.Exists(Directory & Path.DirectorySeparatorChar & DateString) Then
+                System.IO.Directory.CreateDirectory(Directory & Path.DirectorySeparatorChar & DateString)
             End If
 
             'This code will save the images flagged as anomalies
@@ -813,9 +813,9 @@ Public Class Form1
             ' The source file is saved, not the marked grayscale bitmap. Detect resets
             ' AnomalyFileNumber to 1 after a scan, so the next scan's first save is anomaly2. True
             ' overwrites a file of that name.
-            sourceImage = Directory & "\" & FilenameOnly & Filenumber + 1 & ImageFormatType
+            sourceImage = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber + 1 & ImageFormatType
             Dim destinationImage As String
-            destinationImage = Directory & "\" & DateString & "\anomaly" & AnomalyFileNumber & ImageFormatType
+            destinationImage = Directory & Path.DirectorySeparatorChar & DateString & Path.DirectorySeparatorChar & "anomaly" & AnomalyFileNumber & ImageFormatType
             System.IO.File.Copy(sourceImage, destinationImage, True)
             pixeldetected = False
         Catch ex As Exception
@@ -904,7 +904,7 @@ Public Class Form1
 
                         Application.DoEvents()
                         Directory = System.IO.Path.GetDirectoryName(PathString)
-                        PathString = Directory & "\" & FilenameOnly & Filenumber & ImageFormatType
+                        PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
 
                         If Filenumber >= MaxFileNumber Or scanPause = 2 Then
                             ' On finishing, the viewer is pointed at the dated folder. "anomaly1"
@@ -912,12 +912,12 @@ Public Class Form1
                             ' "anomaly", Filenumber to 1 and MaxFileNumber to the number of saved
                             ' images. If nothing was saved, loading anomaly1 throws and
                             ' FilenameParser's Catch skips the rest of its setup.
-                            SavedPath = Directory & "\" & DateString & "\anomaly" & AnomalyFileNumber & ImageFormatType
+                            SavedPath = Directory & Path.DirectorySeparatorChar & DateString & Path.DirectorySeparatorChar & "anomaly" & AnomalyFileNumber & ImageFormatType
                             TempString = "anomaly1" & ImageFormatType
                             FilenameParser()
                             Detection_Button.Text = "Start"
                             startButtontoggle = 0
-                            MessageBox.Show("Image files with anomalies detected have been saved to: " & Chr(13) & "     " & Directory & "\" & DateString & Chr(13) & Chr(13) & _
+                            MessageBox.Show("Image files with anomalies detected have been saved to: " & Chr(13) & "     " & Directory & Path.DirectorySeparatorChar & DateString & Chr(13) & Chr(13) & _
                                             "            Click the ""Play"" button to view the images." _
                             , "SkyEye Viewer")
                             Anomaly_Location_Label.Text = "Paused"
