@@ -594,8 +594,8 @@ Public Class Form1
             Else
                 ' Example for WMV at 10 fps: "-mf w=650:h=489:fps=10:type=jpg -ovc lavc -of lavf
                 ' -lavcopts vcodec=wmv2:trell". For AVI the blank CodecType and LibraryType give
-                ' "-ovc lavc -lavcopts trell". type=jpg is passed whatever ImageFormatType is.
-                batchfile.AppendLine("mencoder mf://@list.txt -mf w=650:h=489:fps=" & fps & ":type=jpg -ovc lavc" & LibraryType & "-lavcopts" & CodecType & "trell -oac copy -o video1." & FormatType)
+                ' "-ovc lavc -lavcopts trell". type is ImageFormatType without its dot.
+                batchfile.AppendLine("mencoder mf://@list.txt -mf w=650:h=489:fps=" & fps & ":type=" & ImageFormatType.Substring(1) & " -ovc lavc" & LibraryType & "-lavcopts" & CodecType & "trell -oac copy -o video1." & FormatType)
             End If
             ' xcopy puts the movie in the image folder, and /Y replaces an existing one there
             ' without asking.
@@ -613,7 +613,10 @@ Public Class Form1
             Timer4.Interval = 1000
             Timer4.Enabled = True
         Catch ex As Exception
-
+            ' Timer4 also clears what was copied before the failure and resets the label.
+            Timer4.Interval = 1000
+            Timer4.Enabled = True
+            MessageBox.Show("The movie could not be created." & Chr(13) & ex.Message, "SkyEye Viewer")
         End Try
 
     End Sub
@@ -744,8 +747,8 @@ Public Class Form1
                 ' sensitivity, both at the same spot and at seven nearby offsets. Byte + Integer
                 ' gives an Integer, so the sums never overflow. TrackBar2 runs from 60 to 300, and
                 ' a sensitivity of 255 or more can never match. Only the last match in a frame is
-                ' kept.
-                If (rgbValues2(pos) > rgbValues1(pos) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos - 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + bmpData2.Stride * 2) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos - bmpData2.Stride + 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos - bmpData2.Stride + 1) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + bmpData2.Stride - 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + bmpData2.Stride + 3) + sensitivity) Then
+                ' kept. A byte in the row padding past Width * 3 holds no pixel and never matches.
+                If (pos Mod bmpData2.Stride < bmap2.Width * 3) And (rgbValues2(pos) > rgbValues1(pos) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos - 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + bmpData2.Stride * 2) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos - bmpData2.Stride + 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos - bmpData2.Stride + 1) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + bmpData2.Stride - 3) + sensitivity) And (rgbValues2(pos) > rgbValues1(pos + bmpData2.Stride + 3) + sensitivity) Then
                     Application.DoEvents()
                     pixeldetected = True
                     ' Worked example with Stride 1952 (650 pixels wide): pos = 195501 gives
@@ -770,10 +773,14 @@ Public Class Form1
             bmap1.UnlockBits(bmpData1)
             bmp.UnlockBits(bmpData)
 
+            ' The previous output is kept while PictureBox1 shows it.
+            If newbmap IsNot Nothing AndAlso newbmap IsNot PictureBox1.Image Then newbmap.Dispose()
             newbmap = bmp
 
             bmap1.Dispose()
             bmap2.Dispose()
+            current_bmap.Dispose()
+            prev_bmap.Dispose()
             System.GC.Collect()
 
             If pixeldetected = True Then
@@ -1021,6 +1028,7 @@ Public Class Form1
         End Using
 
         Dim c As Color = viewerSizeBMP.GetPixel(0, 0)
+        viewerSizeBMP.Dispose()
 
         'Convert to average intensity if needed
         ColorIntensity = CStr(Math.Round((CDec(Math.Round(CDec(c.R))) + CDec(Math.Round(CDec(c.G))) + CDec(Math.Round(CDec(c.B)))) / 3))

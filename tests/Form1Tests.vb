@@ -6,9 +6,10 @@ Public Class Form1Tests
 
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "skyeye-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly form As New Form1()
+    Private frameType As String = ".jpg"
 
-    ' Writes sky1.jpg to skyN.jpg, plain gray frames each brighter than the one before; frame
-    ' spot also has a white point at (80, 60).
+    ' Writes sky1 to skyN of frameType, plain gray frames each brighter than the one before;
+    ' frame spot also has a white point at (80, 60).
     Private Sub WriteFrames(ByVal count As Integer, Optional ByVal spot As Integer = 0)
         Directory.CreateDirectory(folder)
         For i = 1 To count
@@ -17,7 +18,7 @@ Public Class Form1Tests
                     g.Clear(Color.FromArgb(Shade(i), Shade(i), Shade(i)))
                     If i = spot Then g.FillEllipse(Brushes.White, 76, 56, 8, 8)
                 End Using
-                frame.Save(FramePath(i), Imaging.ImageFormat.Jpeg)
+                frame.Save(FramePath(i), If(frameType = ".png", Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg))
             End Using
         Next
     End Sub
@@ -27,15 +28,15 @@ Public Class Form1Tests
     End Function
 
     Private Function FramePath(ByVal number As Integer) As String
-        Return Path.Combine(folder, "sky" & number & ".jpg")
+        Return Path.Combine(folder, "sky" & number & frameType)
     End Function
 
     ' What FIlePath_Click does with the file that the dialog gives.
     Private Sub OpenFrame(ByVal number As Integer)
         form.Show()
         form.SavedPath = FramePath(number)
-        form.TempString = "sky" & number & ".jpg"
-        form.ImageFormatType = ".jpg"
+        form.TempString = "sky" & number & frameType
+        form.ImageFormatType = frameType
         form.FilenameParser()
     End Sub
 
@@ -207,8 +208,11 @@ Public Class Form1Tests
         Assert.Matches("^x=40, y=30  Mag=[0-9.]+$", form.Mouse_Location_Label.Text)
     End Sub
 
-    <Fact>
-    Public Sub Create_makes_a_movie_of_the_chosen_frames()
+    <Theory>
+    <InlineData(".jpg")>
+    <InlineData(".png")>
+    Public Sub Create_makes_a_movie_of_the_chosen_frames(ByVal type As String)
+        frameType = type
         WriteFrames(8)
         OpenFrame(1)
         form.Forward_Click(Nothing, EventArgs.Empty)
@@ -228,7 +232,10 @@ Public Class Form1Tests
         Finally
             File.Delete(encoder)
         End Try
-        Assert.True(New FileInfo(Path.Combine(folder, "video1.avi")).Length > 0)
+        ' The first chunk after "movi" holds the first encoded frame, and is empty when the
+        ' encoder could not decode the frames.
+        Dim movie = File.ReadAllBytes(Path.Combine(folder, "video1.avi"))
+        Assert.True(BitConverter.ToInt32(movie, Text.Encoding.ASCII.GetString(movie).IndexOf("movi00dc") + 8) > 0)
         Assert.False(Directory.Exists(Path.Combine(folder, "SubFolder")))
         Assert.Equal("Create Movie:", form.Label6.Text)
     End Sub
