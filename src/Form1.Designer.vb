@@ -50,7 +50,7 @@ Partial Class Form1
         Me.Backward = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Go_To = New System.Windows.Forms.Button()
-        Me.FIlePath = New System.Windows.Forms.Button()
+        Me.FilePath = New System.Windows.Forms.Button()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Create_FPS_Up_Dn = New System.Windows.Forms.NumericUpDown()
@@ -232,7 +232,7 @@ Partial Class Form1
         Me.SplitContainer1.Panel1.Controls.Add(Me.Label1)
         Me.SplitContainer1.Panel1.Controls.Add(Me.TextBox1)
         Me.SplitContainer1.Panel1.Controls.Add(Me.Go_To)
-        Me.SplitContainer1.Panel1.Controls.Add(Me.FIlePath)
+        Me.SplitContainer1.Panel1.Controls.Add(Me.FilePath)
         '
         'SplitContainer1.Panel2
         '
@@ -323,14 +323,14 @@ Partial Class Form1
         Me.Go_To.Text = "Go to:"
         Me.Go_To.UseVisualStyleBackColor = True
         '
-        'FIlePath
+        'FilePath
         '
-        Me.FIlePath.Location = New System.Drawing.Point(132, 2)
-        Me.FIlePath.Name = "FIlePath"
-        Me.FIlePath.Size = New System.Drawing.Size(60, 23)
-        Me.FIlePath.TabIndex = 0
-        Me.FIlePath.Text = "File Path"
-        Me.FIlePath.UseVisualStyleBackColor = True
+        Me.FilePath.Location = New System.Drawing.Point(132, 2)
+        Me.FilePath.Name = "FilePath"
+        Me.FilePath.Size = New System.Drawing.Size(60, 23)
+        Me.FilePath.TabIndex = 0
+        Me.FilePath.Text = "File Path"
+        Me.FilePath.UseVisualStyleBackColor = True
         '
         'Label8
         '
@@ -559,7 +559,7 @@ Partial Class Form1
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents Go_To As System.Windows.Forms.Button
-    Friend WithEvents FIlePath As System.Windows.Forms.Button
+    Friend WithEvents FilePath As System.Windows.Forms.Button
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Create_FPS_Up_Dn As System.Windows.Forms.NumericUpDown

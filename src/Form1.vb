@@ -70,7 +70,7 @@ Public Class Form1
 
     End Sub
 
-    Sub FIlePath_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FIlePath.Click
+    Sub FilePath_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilePath.Click
         Try
             OpenFileDialog1.Title = "Choose image folder and file"
             OpenFileDialog1.FileName = ""
@@ -293,14 +293,14 @@ Public Class Form1
     ''' While held, Timer2 steps every 150 ms until MouseUp. A quick press ends before the first
     ''' tick, so Click does the single step.
     ''' </summary>
-    Sub Forward_Clic_On(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Forward.MouseDown
+    Sub Forward_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Forward.MouseDown
         FrameDirection = True
         Timer2.Interval = 150
         Timer2.Enabled = True
         TimerSpeed = 0
     End Sub
 
-    Sub Forward_Clic_Off(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Forward.MouseUp
+    Sub Forward_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Forward.MouseUp
         Timer2.Enabled = False
 
     End Sub
@@ -335,7 +335,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Sub Backward_Clic_On(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Backward.MouseDown
+    Sub Backward_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Backward.MouseDown
         Try
             FrameDirection = False
             Timer2.Interval = 150
@@ -347,7 +347,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Sub Backward_Click_off(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Backward.MouseUp
+    Sub Backward_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Backward.MouseUp
         Timer2.Enabled = False
 
     End Sub
@@ -492,7 +492,7 @@ Public Class Form1
 
     End Sub
 
-    Public Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MovieFormatComboBox.SelectedIndexChanged
+    Public Sub MovieFormatComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MovieFormatComboBox.SelectedIndexChanged
         ' Indexes follow the Items order Quicktime, WMV, Flash, AVI. With no selection (-1),
         ' nothing is set.
         If MovieFormatComboBox.SelectedIndex = 0 Then
@@ -881,7 +881,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detection_Button.Click
+    Private Sub Detection_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detection_Button.Click
 
         ' Clicks can arrive through the DoEvents calls inside the scan loop, so this handler and
         ' Detect may run while an outer Detect is still looping. The outer loop sees the changed

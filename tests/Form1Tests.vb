@@ -31,7 +31,7 @@ Public Class Form1Tests
         Return Path.Combine(folder, "sky" & number & frameType)
     End Function
 
-    ' What FIlePath_Click does with the file that the dialog gives.
+    ' What FilePath_Click does with the file that the dialog gives.
     Private Sub OpenFrame(ByVal number As Integer)
         form.Show()
         form.SavedPath = FramePath(number)
@@ -136,18 +136,18 @@ Public Class Form1Tests
         Assert.Equal(Shown(2), form.FrameNumber.Text)
 
         Dim press As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
-        form.Forward_Clic_On(Nothing, press)
+        form.Forward_MouseDown(Nothing, press)
         PumpUntil(Function() form.Filenumber >= 5)
-        form.Forward_Clic_Off(Nothing, press)
+        form.Forward_MouseUp(Nothing, press)
         Dim released = form.Filenumber
         Assert.Equal(Shown(released), form.FrameNumber.Text)
         Threading.Thread.Sleep(300)
         Application.DoEvents()
         Assert.Equal(released, form.Filenumber)
 
-        form.Backward_Clic_On(Nothing, press)
+        form.Backward_MouseDown(Nothing, press)
         PumpUntil(Function() form.Filenumber = 1)
-        form.Backward_Click_off(Nothing, press)
+        form.Backward_MouseUp(Nothing, press)
         Assert.Equal(Shown(1), form.FrameNumber.Text)
     End Sub
 
