@@ -95,7 +95,6 @@ Public Class Form1
 
             Dim y As String
             Filenumber = 0
-            Dim filenum As Integer
             Dim nameOnly As String
             Dim charTotal As Integer
             For i = 0 To TempString.Length - 1
@@ -123,7 +122,6 @@ Public Class Form1
                 ' Every digit is dropped wherever it sits, so "cam2_0042" becomes "cam_".
                 If IsNumeric(y) Then
                     y = ""
-                    filenum = 1
 
                 End If
                 nameOnly = nameOnly & y
@@ -675,7 +673,7 @@ Public Class Form1
                 prev_bmap = New Bitmap(Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber + 1 & ImageFormatType)
             End If
 
-            Dim bmap2 As New Bitmap(CType(current_bmap, Image))
+            Dim bmap2 As New Bitmap(current_bmap)
 
             ' Lock the bitmap's bits.  
             Dim rect2 As New Rectangle(0, 0, bmap2.Width, bmap2.Height)
@@ -690,7 +688,7 @@ Public Class Form1
             Dim bytes2 As Integer = Math.Abs(bmpData2.Stride) * bmap2.Height
             Dim rgbValues2(bytes2 - 1) As Byte
 
-            Dim bmap1 As New Bitmap(CType(prev_bmap, Image))
+            Dim bmap1 As New Bitmap(prev_bmap)
 
             ' Lock the bitmap's bits.  
             Dim rect1 As New Rectangle(0, 0, bmap1.Width, bmap1.Height)
@@ -839,7 +837,7 @@ Public Class Form1
 
             ADU_Gross = 0
 
-            Dim bmap1 As New Bitmap(CType(bmap, Image))
+            Dim bmap1 As New Bitmap(bmap)
 
             ' Lock the bitmap's bits.  
             Dim rect1 As New Rectangle(0, 0, bmap1.Width, bmap1.Height)
@@ -1031,7 +1029,7 @@ Public Class Form1
         viewerSizeBMP.Dispose()
 
         'Convert to average intensity if needed
-        ColorIntensity = CStr(Math.Round((CDec(Math.Round(CDec(c.R))) + CDec(Math.Round(CDec(c.G))) + CDec(Math.Round(CDec(c.B)))) / 3))
+        ColorIntensity = CStr(Math.Round((CDec(c.R) + c.G + c.B) / 3))
 
 
     End Function
