@@ -134,7 +134,7 @@ Public Class Form1
             Directory = System.IO.Path.GetDirectoryName(SavedPath)
             PathString = Directory & Path.DirectorySeparatorChar & FilenameOnly & Filenumber & ImageFormatType
             PictureBox1.Load(PathString)
-            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
 
             Dim dirInfo As New System.IO.DirectoryInfo(Directory)
             ' Get the Files for the Directory.
@@ -219,7 +219,7 @@ Public Class Form1
             Get_ADU()
             TrackBar1.Value = Filenumber
 
-            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
 
 
         Catch ex As Exception
@@ -249,7 +249,7 @@ Public Class Form1
                 PictureBox1.Load(PathString)
                 TrackBar1.Value = Filenumber
 
-                FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+                FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
 
             End If
 
@@ -278,7 +278,7 @@ Public Class Form1
             End If
             PictureBox1.Load(PathString)
             TrackBar1.Value = Filenumber
-            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
             Play.Text = "Play"
             ClickCount = 0
 
@@ -325,7 +325,7 @@ Public Class Form1
 
             PictureBox1.Load(PathString)
             TrackBar1.Value = Filenumber
-            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
             Play.Text = "Play"
             ClickCount = 0
         Catch ex As Exception
@@ -379,7 +379,7 @@ Public Class Form1
             TrackBar1.Value = Filenumber
 
 
-            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
 
             TimerSpeed = TimerSpeed + 1
             ' After 12 steps (about 1.8 s), stepping speeds up to 50 ms.
@@ -412,7 +412,7 @@ Public Class Form1
 
             PictureBox1.Load(PathString)
 
-            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
             ' The frame is loaded before the clamp.
             If (Filenumber >= MaxFileNumber) Then
                 Filenumber = MaxFileNumber - 1
@@ -614,7 +614,7 @@ Public Class Form1
             ' Timer4 also clears what was copied before the failure and resets the label.
             Timer4.Interval = 1000
             Timer4.Enabled = True
-            MessageBox.Show("The movie could not be created." & Chr(13) & ex.Message, "SkyEye Viewer")
+            MessageBox.Show("The movie could not be created." & vbCr & ex.Message, "SkyEye Viewer")
         End Try
 
     End Sub
@@ -922,7 +922,7 @@ Public Class Form1
                             FilenameParser()
                             Detection_Button.Text = "Start"
                             startButtontoggle = 0
-                            MessageBox.Show("Image files with anomalies detected have been saved to: " & Chr(13) & "     " & Directory & Path.DirectorySeparatorChar & DateString & Chr(13) & Chr(13) & _
+                            MessageBox.Show("Image files with anomalies detected have been saved to: " & vbCr & "     " & Directory & Path.DirectorySeparatorChar & DateString & vbCr & vbCr & _
                                             "            Click the ""Play"" button to view the images." _
                             , "SkyEye Viewer")
                             Anomaly_Location_Label.Text = "Paused"
@@ -930,7 +930,7 @@ Public Class Form1
                             Exit Sub
                         Else
 
-                            FrameNumber.Text = "Frame Number: " & Filenumber & Chr(13) & System.IO.File.GetLastWriteTime(PathString)
+                            FrameNumber.Text = "Frame Number: " & Filenumber & vbCr & System.IO.File.GetLastWriteTime(PathString)
                         End If
                         ' Set to 2 by Detect_Anomaly or a re-entrant click, and checked before the
                         ' frame is scanned.

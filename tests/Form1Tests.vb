@@ -49,7 +49,7 @@ Public Class Form1Tests
     End Sub
 
     Private Function Shown(ByVal number As Integer) As String
-        Return "Frame Number: " & number & Chr(13) & File.GetLastWriteTime(FramePath(number))
+        Return "Frame Number: " & number & vbCr & File.GetLastWriteTime(FramePath(number))
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
